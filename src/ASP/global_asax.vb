@@ -1,0 +1,7 @@
+Namespace ASP
+
+    ' The application class that the page's ApplicationInstance names.
+    Public Class global_asax
+        Inherits System.Web.HttpApplication
+    End Class
+End Namespace

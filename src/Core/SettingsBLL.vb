@@ -1,0 +1,5 @@
+Namespace Cylaza.Sysatro.CAS.Core
+
+    Public Class SettingsBLL
+    End Class
+End Namespace

@@ -1,0 +1,5 @@
+Namespace Cylaza.Sysatro.CAS.Domain
+
+    Public Class DoctorSettingsDto
+    End Class
+End Namespace
