@@ -17,7 +17,7 @@ dotnet build src/App.vbproj -nologo -v q
 service postgresql start
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname = 'mews'\"" | grep -q 1 ||
   su postgres -c "psql -qc \"CREATE ROLE mews LOGIN PASSWORD 'mews'\""
-[ "${1:-}" = test ] && su postgres -c "dropdb --if-exists mews"
+[ "${1:-}" = test ] && su postgres -c "dropdb --force --if-exists mews"
 if ! su postgres -c "psql -tAc \"SELECT 1 FROM pg_database WHERE datname = 'mews'\"" | grep -q 1; then
   su postgres -c "createdb -O mews mews"
   PGPASSWORD=mews psql -q -h localhost -U mews mews -f db/schema.sql
