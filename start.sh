@@ -7,12 +7,23 @@ top=$PWD
 export MSBUILDDISABLENODEREUSE=1 UseSharedCompilation=false
 
 packages="mono-complete mono-fastcgi-server4 nginx-light postgresql binutils-mingw-w64-x86-64"
+[ "${1:-}" = test ] && packages="$packages chromium chromium-driver"
 if ! dpkg -s $packages >/dev/null 2>&1; then
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $packages >/dev/null
 fi
 
 dotnet build src/App.vbproj -nologo -v q
+
+# The page's scripts and stylesheets from npm, where the page links them.
+npm ci --no-audit --no-fund --loglevel=error
+mkdir -p src/js/lib src/CSS src/jqueryui/css/cupertino
+cp node_modules/jquery/dist/jquery.min.js node_modules/jquery-ui-dist/jquery-ui.min.js \
+  node_modules/php-date-formatter/js/php-date-formatter.min.js node_modules/jquery-mousewheel/jquery.mousewheel.min.js \
+  node_modules/jquery-datetimepicker/build/jquery.datetimepicker.min.js src/js/lib/
+cp node_modules/jquery-datetimepicker/build/jquery.datetimepicker.min.css src/CSS/jquery.datetimepicker.css
+cp -r node_modules/jquery-ui-themes/themes/cupertino/images src/jqueryui/css/cupertino/
+cp node_modules/jquery-ui-themes/themes/cupertino/jquery-ui.css src/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
 
 service postgresql start
 su postgres -c "psql -tAc \"SELECT 1 FROM pg_roles WHERE rolname = 'mews'\"" | grep -q 1 ||

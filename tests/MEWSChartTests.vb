@@ -8,11 +8,11 @@ Imports Xunit
 
 ' Against the site that "bash start.sh test" starts, with rows that each test puts into its database.
 Public Class MEWSChartTests
-    Const PageUrl As String = "http://127.0.0.1:8080/NS/MEWSChart.aspx"
+    Friend Const PageUrl As String = "http://127.0.0.1:8080/NS/MEWSChart.aspx"
     Const Format As String = "dd/MM/yyyy hh:mm:ss tt"
     Shared ReadOnly Client As New HttpClient()
 
-    Private Shared Sub Sql(ByVal text As String, ByVal ParamArray values() As Object)
+    Friend Shared Sub Sql(ByVal text As String, ByVal ParamArray values() As Object)
         Using con As New NpgsqlConnection("Host=localhost;Database=mews;Username=mews;Password=mews")
             con.Open()
             Using cmd As New NpgsqlCommand(text, con)
@@ -25,7 +25,7 @@ Public Class MEWSChartTests
     End Sub
 
     ' Heart rate scores 2 up to 40, 1 from 41 to 50, 0 from 51; totals 0-1 are green, 2-3 orange, 4 and over red.
-    Private Shared Sub SetUpMasterData()
+    Friend Shared Sub SetUpMasterData()
         Sql("TRUNCATE vital_reading, mews_vital_range, mews_score, vital_type")
         Sql("INSERT INTO vital_type VALUES (1, 'Heart Rate', 2), (2, 'Temperature', 1), (3, 'Weight', 3)")
         Sql("INSERT INTO mews_vital_range (vt_id, mvr_from, mvr_to, mvr_score) VALUES (1, 0, 40, 2), (1, 41, 50, 1), (1, 51, 300, 0), (2, 0, 38.4, 0), (2, 38.5, 45, 2)")
@@ -33,7 +33,7 @@ Public Class MEWSChartTests
             "('0-1', 0, 1, 'green', 'white', 'Routine'), ('2-3', 2, 3, 'orange', 'black', 'Inform nurse'), ('4+', 4, 99, 'red', 'white', 'Call doctor')")
     End Sub
 
-    Private Shared Sub AddReading(ByVal ipNo As String, ByVal vital As Integer, ByVal time As Date, ByVal value As Decimal)
+    Friend Shared Sub AddReading(ByVal ipNo As String, ByVal vital As Integer, ByVal time As Date, ByVal value As Decimal)
         Sql("INSERT INTO vital_reading (ip_no, vt_id, vr_datetime, vr_value) VALUES (@p0, @p1, @p2, @p3)", ipNo, vital, time, value)
     End Sub
 
@@ -59,7 +59,7 @@ Public Class MEWSChartTests
         Return Client.SendAsync(request).Result.Content.ReadAsStringAsync().Result
     End Function
 
-    Private Shared Function Text(ByVal time As Date) As String
+    Friend Shared Function Text(ByVal time As Date) As String
         Return time.ToString(Format, CultureInfo.InvariantCulture)
     End Function
 

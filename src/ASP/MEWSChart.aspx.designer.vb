@@ -121,13 +121,13 @@ Namespace ASP
             Me.WriteUTF8ResourceString(__w, 444, 7, True)
             parameterContainer.Controls(4).RenderControl(__w)
             parameterContainer.Controls(5).RenderControl(__w)
-            Me.WriteUTF8ResourceString(__w, 557, 152, True)
+            Me.WriteUTF8ResourceString(__w, 557, 614, True)
             __w.Write(System.Web.HttpUtility.JavaScriptStringEncode(Request("Pt_No")))
             __w.Write("' + ""&IPNo="" + '")
             __w.Write(System.Web.HttpUtility.JavaScriptStringEncode(Request("IpNo")))
             __w.Write("' + ""&DoCode="" + '")
             __w.Write(System.Web.HttpUtility.JavaScriptStringEncode(Request("DoCode")))
-            Me.WriteUTF8ResourceString(__w, 914, 572, True)
+            Me.WriteUTF8ResourceString(__w, 1376, 576, True)
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -214,10 +214,10 @@ Namespace ASP
             Dim printButton As Button
             Dim infoButton As Button
             Dim parser As IParserAccessor = __ctrl
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(1926, 277, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2392, 277, True))
             searchFrom = __BuildControltxtsearchfrom()
             parser.AddParsedSubObject(searchFrom)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2346, 78, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(2812, 78, True))
             searchTo = __BuildControltxtsearchto()
             parser.AddParsedSubObject(searchTo)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                                &nbsp;&nbsp;" & vbCrLf & "                                            </td>" & vbCrLf & "                                            <td>" & vbCrLf & "                                                "))
@@ -229,7 +229,7 @@ Namespace ASP
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                            </td>" & vbCrLf & "                                            <td>" & vbCrLf & "                                                "))
             infoButton = __BuildControlbtnshowinfo()
             parser.AddParsedSubObject(infoButton)
-            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(3597, 94, True))
+            parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(4063, 94, True))
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>

@@ -6,6 +6,12 @@
 
 
     <link rel="stylesheet" href="../CSS/jquery.datetimepicker.css" type="text/css" /><title>MEWS CHART</title>
+<script src="../js/lib/jquery.min.js" type="text/javascript"></script>
+<script src="../js/lib/jquery-ui.min.js" type="text/javascript"></script>
+<script src="../js/lib/php-date-formatter.min.js" type="text/javascript"></script>
+<script src="../js/lib/jquery.mousewheel.min.js" type="text/javascript"></script>
+<script src="../js/lib/jquery.datetimepicker.min.js" type="text/javascript"></script>
+<script src="../js/MEWSChart.js" type="text/javascript"></script>
    
 <script type="text/javascript">
 
@@ -18,7 +24,7 @@
                 dayOfWeekStart: 0,
                 lang: 'en',
                 scrollMonth: 0,
-                format: 'd/m/Y h:i:s',
+                format: 'd/m/Y h:i:s A',
                 value: formatcurrentdate(querystring)
             });
 
@@ -26,7 +32,7 @@
                 dayOfWeekStart: 0,
                 lang: 'en',
                 scrollMonth: 0,
-                format: 'd/m/Y h:i:s',
+                format: 'd/m/Y h:i:s A',
                 value: formatcurrentdate(querystring)
 
             });
