@@ -38,7 +38,7 @@ Public Class MEWSChartBrowserTests
         Using driver As ChromeDriver = Browse("IpNo=IP-PICK")
             Assert.Equal(MEWSChartTests.Text(Date.Today.AddSeconds(1)), Value(driver, "txtsearchfrom"))
             Dim toText As String = Until(driver, Function(d) If(Value(d, "txtsearchto") <> Value(d, "txtsearchfrom"), Value(d, "txtsearchto"), Nothing))
-            Dim toTime As Date = Date.ParseExact(toText, "dd/MM/yyyy hh:mm:ss tt", CultureInfo.InvariantCulture)
+            Dim toTime As Date = Date.ParseExact(toText, MEWSChartTests.Format, CultureInfo.InvariantCulture)
             Assert.InRange(toTime, Date.Now.AddMinutes(-1), Date.Now)
 
             driver.FindElement(By.Id("txtsearchfrom")).Click()

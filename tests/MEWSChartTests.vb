@@ -9,7 +9,7 @@ Imports Xunit
 ' Against the site that "bash start.sh test" starts, with rows that each test puts into its database.
 Public Class MEWSChartTests
     Friend Const PageUrl As String = "http://127.0.0.1:8080/NS/MEWSChart.aspx"
-    Const Format As String = "dd/MM/yyyy hh:mm:ss tt"
+    Friend Const Format As String = "dd/MM/yyyy hh:mm:ss tt"
     Shared ReadOnly Client As New HttpClient()
 
     Friend Shared Sub Sql(ByVal text As String, ByVal ParamArray values() As Object)
