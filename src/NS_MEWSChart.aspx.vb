@@ -22,7 +22,7 @@ Partial Public Class NS_MEWSChart
                     hidipno.Value = Request.Item("IpNo")
                     hiddocode.Value = Request.Item("DoCode")
                     hidcol_limit.Value = IIf(IsNothing(Request.Item("TotalDateColumnPage")) Or Request.Item("TotalDateColumnPage") = "", 18, Request.Item("TotalDateColumnPage"))
-                    hdnCurrentDate.Value = New GenFunction().GetDateString(Date.Now, "dd/MM/yyyy")
+                    hdnCurrentDate.Value = _genFun.GetDateString(Date.Now, "dd/MM/yyyy")
                     hidchartstatus.Value = _MewsChartBLL.CheckMewsChartConfig()
                     hidchartscorestatus.Value = _MewsChartBLL.CheckMewsScoreConfig("True")
 
@@ -47,8 +47,7 @@ Partial Public Class NS_MEWSChart
     End Sub
 
     Private Function LoadMewsInfo() As Boolean
-        Dim dt As New DataTable
-        dt = _MewsChartBLL.GetMewsInfo()
+        Dim dt As DataTable = _MewsChartBLL.GetMewsInfo()
         Dim strtable As String = "No Data To Display"
         If dt.Rows.Count > 0 Then
             strtable = "<center><table border='0' cellspacing='0' cellpadding='4' style='width:100%;border:1px solid grey;border-collapse:collapse;'>"
@@ -64,8 +63,8 @@ Partial Public Class NS_MEWSChart
     End Function
 
     Private Function Loaddata(ByVal ip_no As String, Optional ByVal fromdatetxt As String = "", Optional ByVal todatetxt As String = "") As Boolean
-        Dim vitaltypesorted As New DataTable
-        Dim vitaltypes As New DataTable
+        Dim vitaltypesorted As DataTable
+        Dim vitaltypes As DataTable
         Dim hasdata As Boolean = True
         Dim chartcontent As String
         Dim todate As New Date
@@ -73,7 +72,7 @@ Partial Public Class NS_MEWSChart
         Dim currentdate As String
         Dim fromdatestr As String = ""
         Dim todatestr As String = ""
-        Dim mewsrec As New DataSet
+        Dim mewsrec As DataSet
         Try
             If fromdatetxt <> "" And todatetxt <> "" Then
                 _genFun.ConvertToDate(fromdatetxt, fromdate, "dd/MM/yyyy hh:mm:ss tt")
@@ -91,7 +90,6 @@ Partial Public Class NS_MEWSChart
             vitaltypes = mewsrec.Tables(0)
             vitaltypesorted = mewsrec.Tables(1)
 
-            Dim tempvital(vitaltypesorted.Rows.Count) As Integer
             Dim strDiv As String = "<table id='tblvitaltype' class='mewsdata table' cellpadding='0'>"
             chartcontent = ""
             If vitaltypesorted.Rows.Count > 0 And vitaltypes.Rows.Count > 0 Then
